@@ -11,7 +11,7 @@ Public Class Form1
         If ProgressBar1.Value = 50 Then
             Timer1.Stop()
 
-            Dim request As Net.HttpWebRequest = Net.WebRequest.Create("https://updates.example/assets/txt/bv-ver.txt")
+            Dim request As Net.HttpWebRequest = Net.WebRequest.Create(My.Settings.UpdateServer & "/assets/txt/bv-ver.txt")
             Dim response As Net.HttpWebResponse = request.GetResponse()
 
             Dim sr As IO.StreamReader = New IO.StreamReader(response.GetResponseStream())
@@ -30,7 +30,7 @@ Public Class Form1
 
         If ProgressBar1.Value = 100 Then
             Timer1.Stop()
-            My.Computer.Network.DownloadFile("https://updates.example/assets/bv-client/setup.msi", "C:\Users\Public\BV-Client\setup.msi")
+            My.Computer.Network.DownloadFile(My.Settings.UpdateServer & "/assets/bv-client/setup.msi", "C:\Users\Public\BV-Client\setup.msi")
             My.Computer.FileSystem.DeleteFile("C:\Users\Public\BV-Client\key.txt")
             Me.Close()
         End If
