@@ -9,16 +9,16 @@ Public Class UpdaterTests
         File.WriteAllText(Path.Combine(client, "key.txt"), "key")
     End Sub
 
-    ' Serves the version file and the installer on 127.0.0.1, starts the updater as its executable does
-    ' and tells whether a message box came, closing any that does.
+    ' Serves the version file and the installer, each where given, on 127.0.0.1, starts the updater as its
+    ' executable does and tells whether a message box came, closing any that does.
     Private Shared Function RunUpdater(version As String, installer As Byte()) As Boolean
         Dim probe As New Sockets.TcpListener(IPAddress.Loopback, 0)
         probe.Start()
         Dim server = "http://127.0.0.1:" & CType(probe.LocalEndpoint, IPEndPoint).Port
         probe.Stop()
-        Dim files As New Dictionary(Of String, Byte()) From {
-            {"/assets/txt/bv-ver.txt", Text.Encoding.UTF8.GetBytes(version)},
-            {"/assets/bv-client/setup.msi", installer}}
+        Dim files As New Dictionary(Of String, Byte())
+        If version IsNot Nothing Then files("/assets/txt/bv-ver.txt") = Text.Encoding.UTF8.GetBytes(version)
+        If installer IsNot Nothing Then files("/assets/bv-client/setup.msi") = installer
         Using listener As New HttpListener()
             listener.Prefixes.Add(server & "/")
             listener.Start()
@@ -76,5 +76,12 @@ Public Class UpdaterTests
         Assert.False(RunUpdater("9.9.9", installer))
         Assert.Equal(installer, File.ReadAllBytes(Path.Combine(client, "setup.msi")))
         Assert.False(File.Exists(Path.Combine(client, "key.txt")))
+    End Sub
+
+    <Fact>
+    Public Sub ShowsAnErrorAndKeepsTheKeyWhenTheServerFails()
+        Assert.True(RunUpdater(Nothing, Nothing))
+        Assert.True(RunUpdater("9.9.9", Nothing))
+        Assert.True(File.Exists(Path.Combine(client, "key.txt")))
     End Sub
 End Class
