@@ -17,6 +17,7 @@ Public Class Form1
 
                 Dim sr As IO.StreamReader = New IO.StreamReader(response.GetResponseStream())
                 Dim newestversion As String = sr.ReadToEnd()
+                response.Close()
                 Dim currentversion As String = Application.ProductVersion
                 If newestversion.Contains(currentversion) Then
                     MsgBox("No Update was Found", MsgBoxStyle.Information, "Error")

@@ -65,7 +65,7 @@ Public Class UpdaterTests
 
     <Fact>
     Public Sub ShowsNoUpdateWhenTheServedVersionIsTheCurrentOne()
-        Assert.True(RunUpdater(Application.ProductVersion, New Byte() {1}))
+        Assert.True(RunUpdater(Diagnostics.FileVersionInfo.GetVersionInfo(GetType(Global.Update.Form1).Assembly.Location).ProductVersion, New Byte() {1}))
         Assert.True(File.Exists(Path.Combine(client, "key.txt")))
         Assert.False(File.Exists(Path.Combine(client, "setup.msi")))
     End Sub
