@@ -19,7 +19,7 @@ Public Class Form1
                 Dim newestversion As String = sr.ReadToEnd()
                 response.Close()
                 Dim currentversion As String = Application.ProductVersion
-                If newestversion.Contains(currentversion) Then
+                If newestversion.Trim() = currentversion Then
                     MsgBox("No Update was Found", MsgBoxStyle.Information, "Error")
                     Timer1.Stop()
                     ProgressBar1.Value = 0
